@@ -120,7 +120,7 @@ Partial Class frmDisplayCodec
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.AutodialGrid.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.AutodialGrid.RowHeadersVisible = False
-        Me.AutodialGrid.RowTemplate.Height = 15
+        Me.AutodialGrid.RowTemplate.Height = 17
         Me.AutodialGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.AutodialGrid.Size = New System.Drawing.Size(547, 271)
         Me.AutodialGrid.TabIndex = 4
