@@ -293,6 +293,8 @@ Public Class frmDisplayCodec
             Next
         End If
         If FoundHeader Then AutodialGrid.DataSource = AutoDialListInternal
+        ' Mono sizes AllCells columns to their headers when the table is bound; fit them to the cells
+        AutodialGrid.AutoResizeColumns()
         AutodialGrid.Refresh()
     End Sub
 

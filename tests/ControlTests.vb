@@ -152,6 +152,22 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub FocusEventsReachTheActiveXHost()
+        Using h As New Host()
+            Dim raised As New List(Of String)
+            AddHandler h.Codec.Enter, Sub() raised.Add("Enter")
+            AddHandler h.Codec.Leave, Sub() raised.Add("Leave")
+            AddHandler h.Codec.Validating, Sub() raised.Add("Validating")
+            AddHandler h.Codec.Validated, Sub() raised.Add("Validated")
+
+            Dim setFocus = Message.Create(h.Codec.Handle, Win32Messages.WM_SETFOCUS, IntPtr.Zero, IntPtr.Zero)
+            GetType(CodecControlInterop).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(h.Codec, {setFocus})
+            User.LoseFocus(h.Codec.ShapeContainer1)
+            Assert.Equal({"Enter", "Leave", "Validating", "Validated"}, raised)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ComRegistrationWritesAndRemovesTheActiveXEntries()
         Dim t = GetType(CodecControlInterop)
         Dim registrar = Function(attr As Type) t.GetMethods(Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).Single(Function(m) m.IsDefined(attr, False))

@@ -62,10 +62,12 @@ Public Class DetailWindowTests
                          {view.ovlReceiveSync.FillColor, view.ovlSendSync.FillColor, view.ovlLineConnected.FillColor, view.ovlIsAlive.FillColor})
             Assert.Equal({"Connected to X", "Ready"}, {view.lblLineStat0.Text, view.lblLineStat1.Text})
             Assert.Empty(h.Sent)
+            User.Tick(view.timIsAlive)
+            Assert.Equal(Color.Red, view.ovlIsAlive.FillColor)
 
             h.Codec.ParseCommand("CodecState 2 TR=5,RE=5,DE=1,L1=Ready")
             Assert.Equal({3, 2}, {view.cmbTransmit.SelectedIndex, view.cmbReceive.SelectedIndex})
-            Assert.Equal(Color.Green, view.ovlReceiveSync.FillColor)
+            Assert.Equal({Color.Green, Color.Green}, {view.ovlReceiveSync.FillColor, view.ovlIsAlive.FillColor})
             Assert.Equal("Connected to X", view.lblLineStat0.Text)
         End Using
     End Sub

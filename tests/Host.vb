@@ -67,6 +67,10 @@ Friend Module User
         Raise(target, If(clicks = 2, "OnMouseDoubleClick", "OnMouseClick"), New MouseEventArgs(MouseButtons.Left, clicks, pt.X, pt.Y, 0))
     End Sub
 
+    Public Sub LoseFocus(ByVal target As Control)
+        Raise(target, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
     Public Sub Tick(ByVal timer As Timer)
         Raise(timer, "OnTick", EventArgs.Empty)
     End Sub
