@@ -160,8 +160,7 @@ Public Class ControlTests
             AddHandler h.Codec.Validating, Sub() raised.Add("Validating")
             AddHandler h.Codec.Validated, Sub() raised.Add("Validated")
 
-            Dim setFocus = Message.Create(h.Codec.Handle, Win32Messages.WM_SETFOCUS, IntPtr.Zero, IntPtr.Zero)
-            GetType(CodecControlInterop).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(h.Codec, {setFocus})
+            User.GiveFocus(h.Codec)
             User.LoseFocus(h.Codec.ShapeContainer1)
             Assert.Equal({"Enter", "Leave", "Validating", "Validated"}, raised)
         End Using

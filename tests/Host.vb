@@ -45,11 +45,11 @@ Friend Class Host
 End Class
 
 ''' <summary>
-''' What the user's mouse and the clock do: each raises the event the control itself would get.
+''' What the user's mouse, the focus and the clock do: each raises the event the control itself would get.
 ''' </summary>
 Friend Module User
-    Private Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    Private Sub Raise(ByVal target As Object, ByVal method As String, ByVal arg As Object)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {arg})
     End Sub
 
     Public Sub Click(ByVal target As Control)
@@ -65,6 +65,13 @@ Friend Module User
     ''' </summary>
     Public Sub MouseAt(ByVal target As Control, ByVal pt As Point, ByVal clicks As Integer)
         Raise(target, If(clicks = 2, "OnMouseDoubleClick", "OnMouseClick"), New MouseEventArgs(MouseButtons.Left, clicks, pt.X, pt.Y, 0))
+    End Sub
+
+    ''' <summary>
+    ''' The focus arriving, as the window's WM_SETFOCUS message.
+    ''' </summary>
+    Public Sub GiveFocus(ByVal target As Control)
+        Raise(target, "WndProc", Message.Create(target.Handle, Win32Messages.WM_SETFOCUS, IntPtr.Zero, IntPtr.Zero))
     End Sub
 
     Public Sub LoseFocus(ByVal target As Control)
