@@ -842,13 +842,16 @@ Partial Public Class CodecControlInterop
                 format.LineAlignment = StringAlignment.Center
 
                 g.DrawString("No connection to server", Curfont, Brushes.Black, rect, format)
+                Curfont.Dispose()
+                format.Dispose()
             End Using
         End Using
 
-        screenImage = Nothing
+        screenImage.Dispose()
 
         ' Work with the transparent image set the size of the pbxWaiting to fit the entire Me
         pbxWaiting.Size = Me.Size
+        If pbxWaiting.Image IsNot Nothing Then pbxWaiting.Image.Dispose()
         pbxWaiting.Image = alphaImage
 
         ' Show the pbxWaiting in full size
@@ -956,7 +959,7 @@ Partial Public Class CodecControlInterop
                                 Case "backcolor"
                                     ' Val understands the "&H" prefix written by ToXML, so "&HFF"
                                     ' reads back as 255.
-                                    Me.BackColor = ActiveXControlHelpers.GetColorFromOleColor(CInt(Val(xmlProperty.InnerText)))
+                                    Me.BackgroundColor = CInt(Val(xmlProperty.InnerText))
                                 Case "forecolor"
                                     Me.ForeColor = ActiveXControlHelpers.GetColorFromOleColor(CInt(Val(xmlProperty.InnerText)))
                                 Case "border"
@@ -1115,6 +1118,7 @@ Partial Public Class CodecControlInterop
             ' At 96 DPI, 1440 twips gives 96 pixels and 113 twips gives 7.53, which CInt rounds to
             ' 8.
             d = CDbl(twips) / 1440 * .DpiX
+            .Dispose()
         End With
         Return CInt(d)
     End Function
@@ -1126,6 +1130,7 @@ Partial Public Class CodecControlInterop
             ' pixels * 1440 is computed as Integer before the conversion, so values beyond
             ' 1,491,308 pixels raise an OverflowException.
             d = CDbl(pixels * 1440) / .DpiX
+            .Dispose()
         End With
         Return CInt(d)
     End Function
@@ -1135,6 +1140,7 @@ Partial Public Class CodecControlInterop
         Dim d As Double
         With host.CreateGraphics
             d = CDbl(twips) / 1440 * .DpiY
+            .Dispose()
         End With
         Return CInt(d)
     End Function
@@ -1144,6 +1150,7 @@ Partial Public Class CodecControlInterop
         Dim d As Double
         With host.CreateGraphics
             d = CDbl(pixels * 1440) / .DpiY
+            .Dispose()
         End With
         Return CInt(d)
     End Function

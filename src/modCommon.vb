@@ -16,9 +16,9 @@ Module modCommon
 
     Friend Function IsLineConnected(ByVal strStatus As String) As Boolean
         Dim lineConnected As Boolean = False
-        ' Nothing throws here, outside the Try. Matching is on the trimmed, lower-cased text.
-        Dim lwStatus = strStatus.Trim.ToLower
+        ' Matching is on the trimmed, lower-cased text; Nothing throws inside the Try and gives False.
         Try
+            Dim lwStatus = strStatus.Trim.ToLower
             Select Case True
                 Case lwStatus = String.Empty : lineConnected = False
                 Case lwStatus.StartsWith("ready") : lineConnected = False

@@ -48,6 +48,7 @@ Public Class ControlTests
             Assert.False(IsLineConnected(idle), idle)
         Next
         Assert.True(IsLineConnected("Connected to Studio B"))
+        Assert.False(IsLineConnected(Nothing))
         Assert.Equal("a b" & vbTab & vbTab & "c", RemoveExtraSpaces("a     b" & vbTab & vbTab & "c"))
     End Sub
 
