@@ -558,12 +558,12 @@ Partial Public Class CodecControlInterop
         ' Initial value could be knob setting
         ' This value is prepended with the word CodecState <ID>
         strParts = strValues(0).Split(New Char() {CChar(" ")}, StringSplitOptions.RemoveEmptyEntries)
-        Dim iInt As Integer
+        Dim intCodecID As Integer
         ' The first comma field must be exactly three space-separated words: the keyword, an ID
         ' equal to CodecID, and the first KEY=VALUE pair, e.g. "CodecState 1 DE=2,EN=2,L1=ON". Any
         ' other shape changes no light or line text, but the line-connected light below is still
         ' recomputed from the existing text.
-        If strParts.GetUpperBound(0) = 2 AndAlso Integer.TryParse(strParts(1), iInt) AndAlso iInt = CodecID Then
+        If strParts.GetUpperBound(0) = 2 AndAlso Integer.TryParse(strParts(1), intCodecID) AndAlso intCodecID = CodecID Then
             ' Initial value could be the one used for the receive sync light
             Dim strTempParts(), strKeyValue As String
             Dim iSendSync, iReceiveSync As Integer
@@ -888,8 +888,8 @@ Partial Public Class CodecControlInterop
                     Case Else
                         ' Parse!
                         strParts = strRow.Split(New Char() {ControlChars.Tab}, StringSplitOptions.None)
-                        Dim iInt As Integer
-                        If strParts.GetUpperBound(0) > 1 AndAlso Integer.TryParse(strParts(1), iInt) AndAlso iInt = CodecID Then
+                        Dim intCodecID As Integer
+                        If strParts.GetUpperBound(0) > 1 AndAlso Integer.TryParse(strParts(1), intCodecID) AndAlso intCodecID = CodecID Then
                             CodecName = strParts(2)
                             Exit For
                         End If

@@ -256,12 +256,12 @@ Public Class frmDisplayCodec
                                 Dim Bitrates As enmZBitRates
                                 Dim SampleRates As enmZSampleRates
                                 Dim JJ As Integer
-                                Dim L() As String
+                                Dim Values() As String
                                 Dim strHeader As String
-                                Dim Test As Integer
+                                Dim intCode As Integer
 
-                                L = Line.Split(New Char() {Char.Parse(vbTab)}, StringSplitOptions.None)
-                                For JJ = 0 To L.GetUpperBound(0)
+                                Values = Line.Split(New Char() {Char.Parse(vbTab)}, StringSplitOptions.None)
+                                For JJ = 0 To Values.GetUpperBound(0)
                                     If Fields.GetUpperBound(0) > JJ Then
                                         ' Fields(0) is the Avail header and each data line has
                                         ' lost its first field, so value JJ lines up with header
@@ -270,23 +270,23 @@ Public Class frmDisplayCodec
                                         strHeader = Fields(JJ + 1).Trim.ToLower
                                         Select Case strHeader
                                             Case "transmit"
-                                                If Integer.TryParse(L(JJ), Test) Then L(JJ) = ConvertEnumToDescription(Transmitter, Test, True)
+                                                If Integer.TryParse(Values(JJ), intCode) Then Values(JJ) = ConvertEnumToDescription(Transmitter, intCode, True)
 
                                             Case "receive"
-                                                If Integer.TryParse(L(JJ), Test) Then L(JJ) = ConvertEnumToDescription(Receiver, Test, True)
+                                                If Integer.TryParse(Values(JJ), intCode) Then Values(JJ) = ConvertEnumToDescription(Receiver, intCode, True)
 
                                             Case "bitrate"
-                                                If Integer.TryParse(L(JJ), Test) Then L(JJ) = ConvertEnumToDescription(Bitrates, Test, True)
+                                                If Integer.TryParse(Values(JJ), intCode) Then Values(JJ) = ConvertEnumToDescription(Bitrates, intCode, True)
 
                                             Case "samplerate"
-                                                If Integer.TryParse(L(JJ), Test) Then L(JJ) = ConvertEnumToDescription(SampleRates, Test, True)
+                                                If Integer.TryParse(Values(JJ), intCode) Then Values(JJ) = ConvertEnumToDescription(SampleRates, intCode, True)
                                         End Select
                                     End If
                                 Next
 
                                 ' Rows.Add throws if a line holds more values than the table has
                                 ' columns, and nothing here catches it.
-                                AutoDialListInternal.Rows.Add(L)
+                                AutoDialListInternal.Rows.Add(Values)
                             End If
                         End If
                 End Select
