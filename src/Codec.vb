@@ -108,9 +108,9 @@ Friend Enum enmZBitRates
     <Description("Not Set")>
     NotSet
     <Description("56 kbps")>
-    kpbs56
+    kbps56
     <Description("64 kbps")>
-    kpbs64
+    kbps64
 End Enum
 Friend Enum enmZSampleRates
     <Description("Not Set")>
@@ -135,7 +135,7 @@ Friend Enum enmZAESInputMode
     LivewireInput
 End Enum
 
-Friend Enum enmZAESOutpuMode
+Friend Enum enmZAESOutputMode
     NotSet
     ConvertToAESIn
     NoConversion
