@@ -15,7 +15,7 @@ Public Class frmDisplayCodec
     ''' Request a dial based on the internal information of the codec
     ''' </summary>
     ''' <param name="lngToDial">ID of the item to dial</param>
-    ''' <remarks>lngToDial is matched with the youtored data in Autodial List from the real codec. Strange but true. Bad Design? yes</remarks>
+    ''' <remarks>lngToDial is matched with the stored data in Autodial List from the real codec. Strange but true. Bad Design? yes</remarks>
     Friend Event AutoDialInternal(ByVal lngToDial As Long)
 
     ''' <summary>
@@ -35,7 +35,7 @@ Public Class frmDisplayCodec
     ''' Request a change in Settings
     ''' </summary>
     ''' <param name="Setting">The setting to change</param>
-    ''' <param name="intValue">The integer value of the enumerator that the Setting enumerates. These are documented in modCommon</param>
+    ''' <param name="intValue">The integer value of the enumerator that the Setting enumerates. These are documented in Codec.vb</param>
     ''' <remarks></remarks>
     Friend Event ChangeSetting(ByVal Setting As enmFieldType, ByVal intValue As Integer)
 
@@ -178,10 +178,10 @@ Public Class frmDisplayCodec
 
                                     Case "AI" 'AD sample rate audio input
                                     Case "AO" 'AD sample rate audio output
-                                    Case "S1" 'line 1 status in stort form
+                                    Case "S1" 'line 1 status in short form
                                     Case "L1" 'line 1 status in long form
                                         lblLineStat0.Text = modCommon.RemoveExtraSpaces(DataFields(1))
-                                    Case "S2" 'line 2 status in stort form
+                                    Case "S2" 'line 2 status in short form
                                     Case "L2" 'line 2 status in long form
                                         lblLineStat1.Text = modCommon.RemoveExtraSpaces(DataFields(1))
                                 End Select
@@ -347,7 +347,7 @@ Public Class frmDisplayCodec
     ''' <summary>
     ''' Convert a code documented by a Description type to the description string
     ''' </summary>
-    ''' <param name="enmHolder">Enumeration class contribed by this namespace</param>
+    ''' <param name="enmHolder">Enumeration class contributed by this namespace</param>
     ''' <param name="intValue">Value of enumeration to convert</param>
     ''' <param name="bolClearNotSet">Change string returned from "Not Set" to String.Empty</param>
     ''' <returns>Description string</returns>
