@@ -938,7 +938,7 @@ Partial Public Class CodecControlInterop
                             ' Element names match case-insensitively and unknown ones are ignored.
                             ' Type, Caption, Width and Height are read but not applied; the height
                             ' always comes from PositionControls. source is always Me here.
-                            Select Case xmlProperty.Name.ToString.ToLower
+                            Select Case xmlProperty.Name.ToLower
                                 Case "type"
                                     ' The contexts type doesnt have to be read, but it could be wrong
                                 Case "name"
@@ -1002,7 +1002,7 @@ Partial Public Class CodecControlInterop
 
 #Region " XML Out "
     Public Function ToXML() As String
-        Return ToXML(Me).OuterXml.ToString
+        Return ToXML(Me).OuterXml
     End Function
 
     Private Function ToXML(ByVal source As CodecControlInterop) As System.Xml.XmlElement
@@ -1216,7 +1216,7 @@ Partial Public Class CodecControlInterop
 
 #End Region
 
-#Region " Line changed function to redraw lights"
+#Region " Location changed function to redraw lights"
     Private Sub CodecControlInterop_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LocationChanged
         'Call this function to correct any redrawing errors
         ovlIsAlive.ResumePaint(True)
